@@ -27,7 +27,7 @@ Public Class Form1
     Sub tMain()
         Dim server As TcpClient
         Dim clientHost As IPAddress() = Dns.GetHostAddresses(Dns.GetHostName) 'Host holen (freies interface)
-        Dim listen As TcpListener = New TcpListener(clientHost(0), 30) 'lauschen auf Port 30
+        Dim listen As TcpListener = New TcpListener(Array.Find(clientHost, Function(a) a.AddressFamily = AddressFamily.InterNetwork), 30) 'lauschen auf Port 30 (erste IPv4-Adresse)
         server = New TcpClient
         listen.Start() 'Panzer ins rollen bringen
         server = listen.AcceptTcpClient 'es kann los gehen
@@ -43,7 +43,9 @@ Public Class Form1
 
             ReDim itTmp(server.ReceiveBufferSize) ' Buffer
             If stream.Read(itTmp, 0, server.ReceiveBufferSize) <= 0 Then
-                Exit Do
+                server.Close() 'Client weg: auf den naechsten warten
+                server = listen.AcceptTcpClient
+                Continue Do
             End If
             Try
                 anweisung = CInt(ASCIIEncoding.ASCII.GetString(itTmp))
@@ -93,6 +95,8 @@ Public Class Form1
             End Select
             stream.Flush()
         Loop While (loop_act)
+        server.Close()
+        listen.Stop()
 
     End Sub
 

@@ -1,11 +1,16 @@
+Imports System.Net
+Imports System.Net.Sockets
 Imports Xunit
 
-' Job 8, in a test process of its own: the server loop ends with the client.
+' Job 8, in a test process of its own: when the client leaves, the server serves the next one.
 Public Class ClientLeavesTest
     <Fact>
-    Public Sub ClosedConnectionEndsTheServerLoop()
+    Public Sub NextClientIsServedAfterTheFirstLeaves()
         Start()
         Client.Close()
-        Assert.True(Form.thread.Join(5000))
+        Client = New TcpClient
+        Client.Connect(Dns.GetHostAddresses(Dns.GetHostName)(0), 30)
+        Assert.Equal({"iTunes: Play"}, Send("1"))
+        Assert.True(Form.thread.IsAlive)
     End Sub
 End Class
