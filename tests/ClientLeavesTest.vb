@@ -2,7 +2,7 @@ Imports System.Net
 Imports System.Net.Sockets
 Imports Xunit
 
-' Job 8, in a test process of its own: when the client leaves, the server serves the next one.
+' In a test process of its own: when the client leaves, the server serves the next one.
 Public Class ClientLeavesTest
     <Fact>
     Public Sub NextClientIsServedAfterTheFirstLeaves()

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports Xunit
 
-' Job 9, in a test process of its own: "Beenden" in the tray menu ends the server and the program.
+' In a test process of its own: "Beenden" in the tray menu ends the server and the program.
 Public Class QuitTest
     <Fact>
     Public Sub BeendenStopsServerAndProgram()

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' Jobs 1 to 7: the program started once, one client that stays connected.
+' The program started once, one client that stays connected.
 Public Class ServerTests
     Public Sub New()
         Start()
