@@ -101,7 +101,7 @@ Public Class Form1
     End Sub
 
     'TrayIcon-Events
-    Private Sub tray_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tray.MouseDoubleClick
+    Private Sub tray_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tray.MouseDoubleClick
         Select Case e.Button
             Case MouseButtons.Right
                 traymenu.Show()
