@@ -1,7 +1,6 @@
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Text
-Imports System.IO
 Imports iTunesLib
 
 
@@ -28,14 +27,11 @@ Public Class Form1
         Dim server As TcpClient
         Dim clientHost As IPAddress() = Dns.GetHostAddresses(Dns.GetHostName) 'Host holen (freies interface)
         Dim listen As TcpListener = New TcpListener(Array.Find(clientHost, Function(a) a.AddressFamily = AddressFamily.InterNetwork), 30) 'lauschen auf Port 30 (erste IPv4-Adresse)
-        server = New TcpClient
         listen.Start() 'Panzer ins rollen bringen
         server = listen.AcceptTcpClient 'es kann los gehen
 
         Do
             Dim stream As NetworkStream = server.GetStream 'warten auf was vom Client
-            Dim reader As New BinaryReader(stream) 'Reader
-            Dim writer As New BinaryWriter(stream) 'Writer
             Dim itAppobj As iTunesApp = New iTunesAppClass 'Instanz bilden
             Dim itTmp As Byte()
             Dim anweisung As Integer
@@ -65,7 +61,7 @@ Public Class Form1
                 Case 4  'iTunes fade out
                     vol_act_old = itAppobj.SoundVolume
                     i = vol_act_old
-                    For ii = 1 To vol_act_old / 1
+                    For ii = 1 To vol_act_old
                         itAppobj.SoundVolume = i - 1
                         i = i - 1
                         Threading.Thread.Sleep(25)
@@ -74,7 +70,7 @@ Public Class Form1
                 Case 5  'iTunes fade in
                     Dim i2 As Integer = 0
                     itAppobj.Play()
-                    For ii = 1 To vol_act_old / 1
+                    For ii = 1 To vol_act_old
                         itAppobj.SoundVolume = i2 + 1
                         i2 = i2 + 1
                         Threading.Thread.Sleep(25)
