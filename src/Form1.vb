@@ -24,23 +24,23 @@ Public Class Form1
 
     'Server
     Sub tMain()
-        Dim server As TcpClient
-        Dim clientHost As IPAddress() = Dns.GetHostAddresses(Dns.GetHostName) 'Host holen (freies interface)
-        Dim listen As TcpListener = New TcpListener(Array.Find(clientHost, Function(a) a.AddressFamily = AddressFamily.InterNetwork), 30) 'lauschen auf Port 30 (erste IPv4-Adresse)
+        Dim client As TcpClient
+        Dim hostAddresses As IPAddress() = Dns.GetHostAddresses(Dns.GetHostName) 'Host holen (freies interface)
+        Dim listen As TcpListener = New TcpListener(Array.Find(hostAddresses, Function(a) a.AddressFamily = AddressFamily.InterNetwork), 30) 'lauschen auf Port 30 (erste IPv4-Adresse)
         listen.Start() 'Panzer ins rollen bringen
-        server = listen.AcceptTcpClient 'es kann los gehen
+        client = listen.AcceptTcpClient 'es kann los gehen
 
         Do
-            Dim stream As NetworkStream = server.GetStream 'warten auf was vom Client
+            Dim stream As NetworkStream = client.GetStream 'warten auf was vom Client
             Dim itAppobj As iTunesApp = New iTunesAppClass 'Instanz bilden
             Dim itTmp As Byte()
             Dim anweisung As Integer
             Dim i, ii As Integer
 
-            ReDim itTmp(server.ReceiveBufferSize) ' Buffer
-            If stream.Read(itTmp, 0, server.ReceiveBufferSize) <= 0 Then
-                server.Close() 'Client weg: auf den naechsten warten
-                server = listen.AcceptTcpClient
+            ReDim itTmp(client.ReceiveBufferSize) ' Buffer
+            If stream.Read(itTmp, 0, client.ReceiveBufferSize) <= 0 Then
+                client.Close() 'Client weg: auf den naechsten warten
+                client = listen.AcceptTcpClient
                 Continue Do
             End If
             Try
@@ -91,7 +91,7 @@ Public Class Form1
             End Select
             stream.Flush()
         Loop While (loop_act)
-        server.Close()
+        client.Close()
         listen.Stop()
 
     End Sub
